@@ -121,7 +121,8 @@ Public Class Form1
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        If ComboBox1.Items.Count > 0 Then
+        ' Under Mono, removing the selected port raises this with the item still listed but none selected.
+        If ComboBox1.SelectedIndex >= 0 Then
             puerto_elegido = ComboBox1.SelectedItem.ToString
             Label2.Text = puerto_elegido
         End If
