@@ -418,6 +418,9 @@ Public Class Form1
                                 indice_procesado = indice_procesado + 1
                             End If
 
+                        Else
+                            ' Lets Timer2 tick while no byte is waiting.
+                            Application.DoEvents()
                         End If
                     End While
 
@@ -474,6 +477,8 @@ Public Class Form1
                             Bloke99(contadora) = aux_entera
                             contadora = contadora + 1
 
+                        Else
+                            Application.DoEvents()
                         End If
                     End While
 
