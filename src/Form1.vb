@@ -96,6 +96,11 @@ Public Class Form1
                     ' 0 lets Timer1_Tick start matching the handshake. The form loads with 1 so
                     ' nothing is read before this.
                     estado = 0 'empezamos fichero.
+                    ' Each session starts again with the name, as after load.
+                    bloke = 99
+                    finalizado = False
+                    timeout_2 = False
+                    detengo = False
 
                     Debug.Text = Debug.Text + "Iniciadas comunicaciones" + Chr(13) + Chr(10)
 
@@ -712,7 +717,7 @@ Public Class Form1
             segm4 = segmento(7)
             ' Little-endian 32-bit count. Example: bytes 4 to 7 = 210, 4, 0, 0 give 210 + 4*256 =
             ' 1234.
-            numaux = segm1 + 256 * segm2 + 65536 * segm3 + segm4 * 256 * 256 * 256
+            numaux = segm1 + 256 * segm2 + 65536 * segm3 + segm4 * 256L * 256 * 256
 
             numaux2 = CUInt(numaux)
 
