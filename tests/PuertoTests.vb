@@ -56,6 +56,10 @@ Public Class PuertoTests
                     Assert.Contains("Finalizacion con EXITO", depuracion.Text)
                     Assert.Equal("ABRIR", ventana.Controls("Button1").Text)
                     Assert.Equal("Seleccione Puerto", ventana.Controls("Label1").Text)
+
+                    ' Opening again downloads again.
+                    CType(ventana.Controls("Button1"), Button).PerformClick()
+                    Assert.True(Espera(Function() Text.RegularExpressions.Regex.Matches(depuracion.Text, "Finalizacion con EXITO").Count = 2, 60), depuracion.Text)
                 End Sub)
 
         Dim lineas() As String = IO.File.ReadAllLines("EQUIPO-LOGGER_001/LOGGER_001-0000012345.txt")
