@@ -102,7 +102,7 @@ Public Class Form1
                     timeout_2 = False
                     detengo = False
 
-                    Debug.Text = Debug.Text + "Iniciadas comunicaciones" + Chr(13) + Chr(10)
+                    Debug.Text = Debug.Text + "Iniciadas comunicaciones" + vbCrLf
 
 
                 Else
@@ -435,7 +435,7 @@ Public Class Form1
                     ' one another in request order.
                     While zz < 256
 
-                        lineak = Procesado(zz) + Chr(13) + Chr(10)
+                        lineak = Procesado(zz) + vbCrLf
 
                         My.Computer.FileSystem.WriteAllText(nombre_carpeta + "\" + nombre_archivo, lineak, True)
 
@@ -446,12 +446,12 @@ Public Class Form1
                     If timeout_2 = True Or contadora < 2559 Then
                         Timer1.Stop()
                         Timer2.Stop()
-                        Debug.Text = Debug.Text + "Fallo en recepcion completa del bloque" + Chr(13) + Chr(10)
+                        Debug.Text = Debug.Text + "Fallo en recepcion completa del bloque" + vbCrLf
                         detengo = True
                     Else
                         Timer1.Start()
                         Timer2.Stop()
-                        Debug.Text = Debug.Text + "Bloque " + CStr(bloke) + " procesado" + Chr(13) + Chr(10)
+                        Debug.Text = Debug.Text + "Bloque " + CStr(bloke) + " procesado" + vbCrLf
                         detengo = False
                         comando = 0
                         instruccion = 0
@@ -490,7 +490,7 @@ Public Class Form1
                     If timeout_2 = True Or contadora < 19 Then
                         Timer1.Stop()
                         Timer2.Stop()
-                        Debug.Text = Debug.Text + "Fallo en recepcion completa del NOMBRE" + Chr(13) + Chr(10)
+                        Debug.Text = Debug.Text + "Fallo en recepcion completa del NOMBRE" + vbCrLf
                         detengo = True
                     Else
                         Timer1.Start()
@@ -506,7 +506,7 @@ Public Class Form1
 
 
                 ElseIf bloke = 13 Then
-                    Debug.Text = Debug.Text + "Finalizacion con EXITO" + Chr(13) + Chr(10)
+                    Debug.Text = Debug.Text + "Finalizacion con EXITO" + vbCrLf
                     finalizado = True
 
                 End If
@@ -523,7 +523,7 @@ Public Class Form1
         ' On finish the port is closed and the button reset, so the user can scan and open again.
         If finalizado = True Then
 
-            Debug.Text = Debug.Text + "FIN DEL PROGRAMA" + Chr(13) + Chr(10)
+            Debug.Text = Debug.Text + "FIN DEL PROGRAMA" + vbCrLf
 
             Timer1.Stop()
             Timer2.Stop()
@@ -573,9 +573,9 @@ Public Class Form1
 
         nombre_archivo = nombre_archivo + ".txt"
 
-        Debug.Text = Debug.Text + nombre_archivo + Chr(13) + Chr(10)
+        Debug.Text = Debug.Text + nombre_archivo + vbCrLf
 
-        Debug.Text = Debug.Text + "Nombre de Carpeta" + nombre_carpeta + Chr(13) + Chr(10)
+        Debug.Text = Debug.Text + "Nombre de Carpeta" + nombre_carpeta + vbCrLf
 
         nombre = "hola.txt"
 
@@ -739,7 +739,7 @@ Public Class Form1
     ''' bytes and resets the handshake so the next tick waits for a fresh "ONLINE" or "ACK".
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        Debug.Text = Debug.Text + "Abortadas comunicaciones Timer2 overflow" + Chr(13) + Chr(10)
+        Debug.Text = Debug.Text + "Abortadas comunicaciones Timer2 overflow" + vbCrLf
         While SerialPort1.BytesToRead > 0
 
             basura = SerialPort1.ReadByte
