@@ -10,7 +10,6 @@ Public Class Form1
     Dim letra As Byte
     Dim basura As Byte
 
-    Dim aux_byte As Byte
     Dim instruccion As Integer
     Dim comando As Integer
     Dim segmento(10) As Integer
@@ -23,7 +22,6 @@ Public Class Form1
     Dim contadora As Integer
     Dim parcial As UInt32
     Dim longitud As Integer
-    Dim aux_entera As Integer
     Dim timeout_2 As Boolean
     Dim detengo As Boolean
     Dim corrupto As Boolean
@@ -37,7 +35,6 @@ Public Class Form1
     Dim Procesado(256) As String
     Dim indice_procesado As Integer
     Dim file As FileStream
-    Dim lineak As String
     Dim zz As Integer
     Dim Externo As Application
 
@@ -408,9 +405,7 @@ Public Class Form1
                     indice_procesado = 0
                     While contadora < 2560 And timeout_2 = False  '512*5 bytes al mes 1024 registros secuenciales 2560 bytes
                         If SerialPort1.BytesToRead > 0 Then
-                            aux_byte = SerialPort1.ReadByte
-                            aux_entera = aux_byte
-                            segmento(parcial) = aux_entera
+                            segmento(parcial) = SerialPort1.ReadByte
 
                             contadora = contadora + 1
                             parcial = parcial + 1
@@ -435,9 +430,7 @@ Public Class Form1
                     ' one another in request order.
                     While zz < 256
 
-                        lineak = Procesado(zz) + vbCrLf
-
-                        My.Computer.FileSystem.WriteAllText(nombre_carpeta + "\" + nombre_archivo, lineak, True)
+                        My.Computer.FileSystem.WriteAllText(nombre_carpeta + "\" + nombre_archivo, Procesado(zz) + vbCrLf, True)
 
                         zz = zz + 1
                     End While
@@ -477,9 +470,7 @@ Public Class Form1
                     ' name, and the next 10 complete the file name.
                     While contadora < 20 And timeout_2 = False
                         If SerialPort1.BytesToRead > 0 Then
-                            aux_byte = SerialPort1.ReadByte
-                            aux_entera = aux_byte
-                            Bloke99(contadora) = aux_entera
+                            Bloke99(contadora) = SerialPort1.ReadByte
                             contadora = contadora + 1
 
                         Else
@@ -550,7 +541,6 @@ Public Class Form1
     Private Sub Extrae_nombre()
 
         Dim contador As Integer
-        Dim nombre As String
         corrupto = False
 
         nombre_carpeta = "EQUIPO-"
@@ -576,8 +566,6 @@ Public Class Form1
         Debug.Text = Debug.Text + nombre_archivo + vbCrLf
 
         Debug.Text = Debug.Text + "Nombre de Carpeta" + nombre_carpeta + vbCrLf
-
-        nombre = "hola.txt"
 
         ' The path is relative, so the folder is created under the current working directory.
         ' CreateDirectory does nothing if the folder already exists.
@@ -703,30 +691,19 @@ Public Class Form1
 
             Procesado(indice_procesado) = Procesado(indice_procesado) + "   "
 
-            Dim numaux As Object
-            Dim segm1 As Integer
-            Dim segm2 As Integer
-            Dim segm3 As Integer
-            Dim segm4 As Integer
-            Dim numaux1 As Decimal
-            Dim numaux2 As UInt32
+            Dim valor As Decimal
+            Dim cuenta As UInt32
 
-            segm1 = segmento(4)
-            segm2 = segmento(5)
-            segm3 = segmento(6)
-            segm4 = segmento(7)
             ' Little-endian 32-bit count. Example: bytes 4 to 7 = 210, 4, 0, 0 give 210 + 4*256 =
             ' 1234.
-            numaux = segm1 + 256 * segm2 + 65536 * segm3 + segm4 * 256L * 256 * 256
-
-            numaux2 = CUInt(numaux)
+            cuenta = segmento(4) + 256 * segmento(5) + 65536 * segmento(6) + segmento(7) * 256L * 256 * 256
 
             ' The count is in tenths, so 1234 becomes 123.4.
-            numaux1 = numaux2 / 10
+            valor = cuenta / 10
 
             ' CStr uses the current culture, so the decimal separator may be a comma, as in
             ' "123,4".
-            Procesado(indice_procesado) = Procesado(indice_procesado) & CStr(numaux1)
+            Procesado(indice_procesado) = Procesado(indice_procesado) & CStr(valor)
 
             Procesado(indice_procesado) = Procesado(indice_procesado) + "         "
 
