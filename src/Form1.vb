@@ -35,7 +35,7 @@ Public Class Form1
     Dim Procesado(256) As String
     Dim indice_procesado As Integer
     Dim file As FileStream
-    Dim zz As Integer
+    Dim linea As Integer
     Dim Externo As Application
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -137,18 +137,18 @@ Public Class Form1
     ''' </summary>
     Private Sub Comprueba_puertos()
 
-        Dim terre As Integer
-        Dim oo As Integer
-        terre = 0
+        Dim puertos_encontrados As Integer
+        Dim indice_puerto As Integer
+        puertos_encontrados = 0
 
 
-        For oo = 1 To 20
+        For indice_puerto = 1 To 20
 
             Try
 
                 ' If the open throws, SerialPort1 keeps the earlier closed instance, so IsOpen
                 ' below is False.
-                SerialPort1 = My.Computer.Ports.OpenSerialPort(Puertos_posibles(oo), 9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.One)
+                SerialPort1 = My.Computer.Ports.OpenSerialPort(Puertos_posibles(indice_puerto), 9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.One)
 
             Catch ex As Exception
 
@@ -156,14 +156,14 @@ Public Class Form1
 
             If (SerialPort1.IsOpen = True) Then
 
-                If Not ComboBox1.Items.Contains(Puertos_posibles(oo)) Then
-                    ComboBox1.Items.Add(Puertos_posibles(oo))
+                If Not ComboBox1.Items.Contains(Puertos_posibles(indice_puerto)) Then
+                    ComboBox1.Items.Add(Puertos_posibles(indice_puerto))
                 End If
-                terre = terre + 1
+                puertos_encontrados = puertos_encontrados + 1
                 SerialPort1.Close()
             Else
-                If ComboBox1.Items.Contains(Puertos_posibles(oo)) Then
-                    ComboBox1.Items.Remove(Puertos_posibles(oo))
+                If ComboBox1.Items.Contains(Puertos_posibles(indice_puerto)) Then
+                    ComboBox1.Items.Remove(Puertos_posibles(indice_puerto))
                 End If
             End If
         Next
@@ -424,15 +424,15 @@ Public Class Form1
                         End If
                     End While
 
-                    zz = 0
+                    linea = 0
 
                     ' Appends all 256 lines to the file created by Extrae_nombre, so blocks follow
                     ' one another in request order.
-                    While zz < 256
+                    While linea < 256
 
-                        My.Computer.FileSystem.WriteAllText(nombre_carpeta + "\" + nombre_archivo, Procesado(zz) + vbCrLf, True)
+                        My.Computer.FileSystem.WriteAllText(nombre_carpeta + "\" + nombre_archivo, Procesado(linea) + vbCrLf, True)
 
-                        zz = zz + 1
+                        linea = linea + 1
                     End While
 
 
